@@ -350,10 +350,9 @@ Public Class FormEs01
 
         NumeroEsatto = SaltiDaFAreMin1
         ' This runs only when the first draw would put the target below offset 0. Retries draw the
-        ' start from 1 to NumeroMassimo + 9 and the steps from 1 to 2, not from the ranges used
-        ' above.
+        ' start from the same range as above, and the steps from 1 to 2.
         While Casuale1 - NumeroEsatto < 0
-            Casuale1 = MioRandom.Next(1, NumeroMassimo + 10)
+            Casuale1 = MioRandom.Next(1, NumeroMassimo + 1)
             SaltiDaFAreMin1 = MioRandom.Next(1, 3)
             NumeroEsatto = SaltiDaFAreMin1
         End While
