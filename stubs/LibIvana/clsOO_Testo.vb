@@ -60,11 +60,13 @@ Public Class clsOO_Testo
     ''' </summary>
     Public Shared Sub SalvaPDF()
         Dim Profilo As String = IO.Path.Combine(IO.Path.GetTempPath, "SaltiLinea-LibreOffice")
+        Dim Documento As String = ScriviDocumento()
         Dim Avvio As New ProcessStartInfo(TrovaSoffice())
         Avvio.Arguments = "-env:UserInstallation=" & New Uri(Profilo).AbsoluteUri & " --headless --convert-to pdf --outdir """ &
-            Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & """ """ & ScriviDocumento() & """"
+            Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & """ """ & Documento & """"
         Avvio.UseShellExecute = False
         Process.Start(Avvio).WaitForExit()
+        IO.Directory.Delete(IO.Path.GetDirectoryName(Documento), True)
     End Sub
 
     Public Shared Sub ChiudiDocumento()
