@@ -10,9 +10,10 @@ Namespace My
             Dim Sezione = TryCast(Global.System.Configuration.ConfigurationManager.GetSection("userSettings/SaltiLinea.My.MySettings"), Global.System.Configuration.ClientSettingsSection)
             If Sezione Is Nothing Then Exit Sub
             For Each Impostazione As Global.System.Configuration.SettingElement In Sezione.Settings
-                If PropertyValues(Impostazione.Name) Is Nothing OrElse Impostazione.Value.ValueXml Is Nothing Then Continue For
-                PropertyValues(Impostazione.Name).SerializedValue = Impostazione.Value.ValueXml.InnerText
-                PropertyValues(Impostazione.Name).Deserialized = False
+                Dim Valore As Global.System.Configuration.SettingsPropertyValue = PropertyValues(Impostazione.Name)
+                If Valore Is Nothing OrElse Impostazione.Value.ValueXml Is Nothing Then Continue For
+                Valore.SerializedValue = Impostazione.Value.ValueXml.InnerText
+                Valore.Deserialized = False
             Next
         End Sub
     End Class
