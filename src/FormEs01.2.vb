@@ -1,8 +1,9 @@
 Public Class FormEs01
 
     ''' <summary>
-    ''' Rows 0 to 100, indexed by QuantiEserciziCompletati. Column 0 holds the problem text plus the
-    ''' right answer, column 1 the wrong answers given, and column 2 the time taken.
+    ''' Rows 0 to 100 at first, and 100 more from RispostaEsatta when they are full, indexed by
+    ''' QuantiEserciziCompletati. Column 0 holds the problem text plus the right answer, column 1
+    ''' the wrong answers given, and column 2 the time taken.
     ''' </summary>
     Dim ArchivioPerStampa(100, 2) As String
     ''' <summary>
@@ -154,7 +155,7 @@ Public Class FormEs01
         Button2.Text = "AVANTI"
         Dim Problema, Risposta As Integer
         ' The loop leaves Risposta below Problema, so the answer is INDIETRO (Button1).
-        Problema = MioRandom.Next(1, NumeroMassimo + 1)
+        Problema = MioRandom.Next(NumeroMinimo + 1, NumeroMassimo + 1)
         Risposta = MioRandom.Next(NumeroMinimo, NumeroMassimo)
         Do While Risposta >= Problema
             Risposta = MioRandom.Next(NumeroMinimo, NumeroMassimo)
@@ -187,7 +188,7 @@ Public Class FormEs01
         Dim Problema, Risposta As Integer
         ' The target is always behind, so walking forward cannot reach it and the answer is NO
         ' (Button2).
-        Problema = MioRandom.Next(1, NumeroMassimo + 1)
+        Problema = MioRandom.Next(NumeroMinimo + 1, NumeroMassimo + 1)
         Risposta = MioRandom.Next(NumeroMinimo, NumeroMassimo)
         Do While Risposta >= Problema
             Risposta = MioRandom.Next(NumeroMinimo, NumeroMassimo)
@@ -220,7 +221,7 @@ Public Class FormEs01
         Button2.Text = "NO"
         Dim Problema, Risposta As Integer
         ' The target is always behind, so the answer is SÌ (Button1).
-        Problema = MioRandom.Next(1, NumeroMassimo + 1)
+        Problema = MioRandom.Next(NumeroMinimo + 1, NumeroMassimo + 1)
         Risposta = MioRandom.Next(NumeroMinimo, NumeroMassimo)
         Do While Risposta >= Problema
             Risposta = MioRandom.Next(NumeroMinimo, NumeroMassimo)
@@ -252,7 +253,7 @@ Public Class FormEs01
         Button2.Text = "DAVANTI"
         Dim Problema, Risposta As Integer
         ' The target is always behind, so the answer is DIETRO (Button1).
-        Problema = MioRandom.Next(1, NumeroMassimo + 1)
+        Problema = MioRandom.Next(NumeroMinimo + 1, NumeroMassimo + 1)
         Risposta = MioRandom.Next(NumeroMinimo, NumeroMassimo)
         Do While Risposta >= Problema
             Risposta = MioRandom.Next(NumeroMinimo, NumeroMassimo)
@@ -291,7 +292,7 @@ Public Class FormEs01
         'Salto in avanti: dove arriva?
         TextBoxNumero.Text = ""
         Dim Problema As Integer
-        Problema = MioRandom.Next(NumeroMinimo, NumeroMassimo) 'Il numero dove uno si trova
+        Problema = MioRandom.Next(NumeroMinimo, NumeroMassimo - 1) 'Il numero dove uno si trova
         NumeroEsatto = Problema + 2
         LabelConsegna.Text = "Jimmy è sul numero " & NumLett(Problema) & ". Se fa due salti in avanti, che numero raggiunge? "
         ArchivioPerStampa(QuantiEserciziCompletati, 0) = LabelConsegna.Text & " "
@@ -351,9 +352,9 @@ Public Class FormEs01
         Dim Problema As Integer
         Problema = MioRandom.Next(NumeroMinimo + 1, NumeroMassimo + 1) 'Il numero dove uno si trova
         ' The answer is the step count, 1 or 2. The pair is redrawn while the target would be
-        ' negative.
+        ' below NumeroMinimo.
         NumeroEsatto = MioRandom.Next(1, 3)
-        Do While Problema - NumeroEsatto < 0
+        Do While Problema - NumeroEsatto < NumeroMinimo
             Problema = MioRandom.Next(1, NumeroMassimo + 1)
             NumeroEsatto = MioRandom.Next(1, 3)
         Loop
@@ -439,8 +440,8 @@ Public Class FormEs01
         Dim Problema, NumDaAggiungere As Integer
         Problema = MioRandom.Next(NumeroMinimo + 2, NumeroMassimo + 1) 'Il numero dove uno si trova
         NumDaAggiungere = MioRandom.Next(2, NumeroMassimo) 'Numero di salti indietro
-        ' The pair is redrawn while the arrival point would be negative.
-        Do While Problema - NumDaAggiungere < 0
+        ' The pair is redrawn while the arrival point would be below NumeroMinimo.
+        Do While Problema - NumDaAggiungere < NumeroMinimo
             Problema = MioRandom.Next(NumeroMinimo + 2, NumeroMassimo + 1)
             NumDaAggiungere = MioRandom.Next(NumeroMinimo + 2, NumeroMassimo) 'Numero di salti indietro
         Loop
@@ -475,9 +476,9 @@ Public Class FormEs01
         Dim Problema As Integer
         Problema = MioRandom.Next(NumeroMinimo + 2, NumeroMassimo + 1) 'Il numero dove uno si trova
         ' The answer is the jump count. The target shown, Problema - NumeroEsatto, is redrawn
-        ' until it is not negative.
+        ' until it is not below NumeroMinimo.
         NumeroEsatto = MioRandom.Next(NumeroMinimo + 2, NumeroMassimo)
-        Do While Problema - NumeroEsatto < 0
+        Do While Problema - NumeroEsatto < NumeroMinimo
             Problema = MioRandom.Next(NumeroMinimo + 2, NumeroMassimo + 1)
             NumeroEsatto = MioRandom.Next(NumeroMinimo + 2, NumeroMassimo)
         Loop
@@ -511,10 +512,10 @@ Public Class FormEs01
         TextBoxNumero.Text = ""
         Dim Tmp As Integer
         ' The answer is the start. The position shown, NumeroEsatto - Tmp, is redrawn until it is
-        ' not negative.
+        ' not below NumeroMinimo.
         NumeroEsatto = MioRandom.Next(NumeroMinimo + 2, NumeroMassimo + 1) 'Il numero dove uno si trova
         Tmp = MioRandom.Next(NumeroMinimo + 2, NumeroMassimo)
-        Do While NumeroEsatto - Tmp < 0
+        Do While NumeroEsatto - Tmp < NumeroMinimo
             NumeroEsatto = MioRandom.Next(NumeroMinimo + 2, NumeroMassimo + 1) 'Il numero dove uno si trova
             Tmp = MioRandom.Next(NumeroMinimo + 2, NumeroMassimo)
         Loop
@@ -544,6 +545,13 @@ Public Class FormEs01
         ArchivioPerStampa(QuantiEserciziCompletati, 2) = (Tempo \ 60).ToString & """" & (Tempo Mod 60).ToString & "'"
         ' Moves the archive to the next row, so the next problem text is written there.
         QuantiEserciziCompletati += 1
+        ' A full archive is copied into one with 100 more rows; the columns stay three, so every
+        ' row keeps its place.
+        If QuantiEserciziCompletati > ArchivioPerStampa.GetUpperBound(0) Then
+            Dim Archivio(ArchivioPerStampa.GetUpperBound(0) + 100, 2) As String
+            Array.Copy(ArchivioPerStampa, Archivio, ArchivioPerStampa.Length)
+            ArchivioPerStampa = Archivio
+        End If
         PulsanteAvanti.Focus()
     End Sub
 
@@ -636,9 +644,12 @@ Public Class FormEs01
 
 
         Catch ex As Exception
+            ' The error is shown, and a hidden document is closed without saving.
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+            If SePdf = True Then LibIvana.clsOO_Testo.ChiudiDocumento()
+            Exit Sub
         End Try
 
-        ' Runs even when writing failed inside the Try, because the Catch swallows the exception.
         If SePdf = True Then
             'FILE PDF
             LibIvana.clsOO_Testo.SalvaPDF()
@@ -717,8 +728,8 @@ Public Class FormEs01
     Private Sub TextBoxNumero_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles TextBoxNumero.KeyUp
         ' After a right answer the panel is hidden, so Enter is ignored until the next problem.
         If PanelNumero.Visible = False Then Exit Sub
-        ' An empty box is skipped, so CInt is never given an empty string from here.
-        If TextBoxNumero.Text.Trim = "" Then Exit Sub
+        ' A box that holds no number, empty or pasted, is skipped, so CInt never throws from here.
+        If Not IsNumeric(TextBoxNumero.Text) Then Exit Sub
         If e.KeyCode = Keys.Enter Then
             If CInt(TextBoxNumero.Text) = NumeroEsatto Then
                 Timer1.Stop()
@@ -735,14 +746,14 @@ Public Class FormEs01
 
     Private Sub PulsanteConfermaNumero_MouseUp(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles PulsanteConfermaNumero.MouseUp
         If PanelNumero.Visible = False Then Exit Sub
-        If TextBoxNumero.Text.Trim = "" Then Exit Sub
+        If Not IsNumeric(TextBoxNumero.Text) Then Exit Sub
         If CInt(TextBoxNumero.Text) = NumeroEsatto Then
             Timer1.Stop()
-            ArchivioPerStampa(QuantiEserciziCompletati, 0) &= sender.text & " "
-            LabelConsegna.Text &= sender.text
+            ArchivioPerStampa(QuantiEserciziCompletati, 0) &= TextBoxNumero.Text & " "
+            LabelConsegna.Text &= TextBoxNumero.Text
             RispostaEsatta()
         Else
-            ArchivioPerStampa(QuantiEserciziCompletati, 1) &= sender.text & "   "
+            ArchivioPerStampa(QuantiEserciziCompletati, 1) &= TextBoxNumero.Text & "   "
             RispostaErrata()
         End If
     End Sub

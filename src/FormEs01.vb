@@ -3,8 +3,9 @@ Imports LibreriaMatematica.ConvertiDaCifreInLettere
 Public Class FormEs01
     ''' <summary>
     ''' One row per exercise, indexed by QuantiEserciziCompletati; VB bounds are inclusive, so rows
-    ''' run from 0 to 100. Column 0 holds the problem text plus the correct answer, column 1 the
-    ''' wrong answers tried, and column 2 the time taken.
+    ''' run from 0 to 100, and RispostaEsatta adds 100 more when they are full. Column 0 holds the
+    ''' problem text plus the correct answer, column 1 the wrong answers tried, and column 2 the
+    ''' time taken.
     ''' </summary>
     Private ArchivioPerStampa(100, 2) As String
     Private QuantiEserciziCompletati As Integer = 0
@@ -281,7 +282,7 @@ Public Class FormEs01
     End Sub
     Private Sub CreaProblema10()
         TextBoxNumero.Text = ""
-        Dim Partenza As Integer = MioRandom.Next(NumeroMassimo)
+        Dim Partenza As Integer = MioRandom.Next(NumeroMassimo - 1)
         NumeroEsatto = NumeroPartenza + Partenza + 2
         LabelConsegna.Text = "Jimmy è sul numero " & NumLett(Partenza + NumeroPartenza) & ". Se fa due salti in avanti, che numero raggiunge? "
         ArchivioPerStampa(QuantiEserciziCompletati, 0) = LabelConsegna.Text & " "
@@ -569,6 +570,13 @@ Public Class FormEs01
         ' Only a correct answer moves to the next row; wrong attempts keep piling up in column 1
         ' of the current row.
         QuantiEserciziCompletati += 1
+        ' A full archive is copied into one with 100 more rows; the columns stay three, so every
+        ' row keeps its place.
+        If QuantiEserciziCompletati > ArchivioPerStampa.GetUpperBound(0) Then
+            Dim Archivio(ArchivioPerStampa.GetUpperBound(0) + 100, 2) As String
+            Array.Copy(ArchivioPerStampa, Archivio, ArchivioPerStampa.Length)
+            ArchivioPerStampa = Archivio
+        End If
         PulsanteAvanti.Focus()
     End Sub
     ''' <summary>
@@ -609,8 +617,8 @@ Public Class FormEs01
             Exit Sub
         End If
 
-        ' Any exception while filling the document is swallowed; in PDF mode the save and close
-        ' below still run.
+        ' An exception while filling the document is shown, and in PDF mode the document is
+        ' closed without saving.
         Try
             'Il primo passo è aprire un documento
             If SePdf Then
@@ -652,7 +660,9 @@ Public Class FormEs01
             Next
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+            If SePdf = True Then LibIvana.clsOO_Testo.ChiudiDocumento()
+            Exit Sub
         End Try
 
         If SePdf = True Then
@@ -733,8 +743,8 @@ Public Class FormEs01
         ' After a correct answer the panel is hidden, so a late Enter cannot score the same
         ' problem twice.
         If PanelNumero.Visible = False Then Exit Sub
-        ' Blank text would make CInt throw, so it is ignored here.
-        If TextBoxNumero.Text.Trim = "" Then Exit Sub
+        ' Text that is not a number, blank or pasted, would make CInt throw, so it is ignored here.
+        If Not IsNumeric(TextBoxNumero.Text) Then Exit Sub
         If e.KeyCode <> Keys.Enter Then Exit Sub
         If CInt(TextBoxNumero.Text) = NumeroEsatto Then
             Timer1.Stop()
@@ -755,7 +765,7 @@ Public Class FormEs01
     ''' </summary>
     Private Sub PulsanteConfermaNumero_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PulsanteConfermaNumero.MouseUp
         If PanelNumero.Visible = False Then Exit Sub
-        If TextBoxNumero.Text.Trim = "" Then Exit Sub
+        If Not IsNumeric(TextBoxNumero.Text) Then Exit Sub
         If CInt(TextBoxNumero.Text) = NumeroEsatto Then
             Timer1.Stop()
             ArchivioPerStampa(QuantiEserciziCompletati, 0) = ArchivioPerStampa(QuantiEserciziCompletati, 0) & TextBoxNumero.Text & " "

@@ -4,35 +4,29 @@ Public Class RegoleTests
 
     ''' <summary>
     ''' Every problem of each kind, answered from its own text, is scored right, and every position
-    ''' that it names lies on the line, from NumeroPartenza to NumeroPartenza + 20. A FormEs01 keeps
-    ''' 101 exercises, so the kind is chosen anew from the menu every 100.
+    ''' that it names lies on the line, from NumeroPartenza to NumeroPartenza + 20. One FormEs01
+    ''' goes past the 101 rows that its archive has at first.
     ''' </summary>
     <Theory>
-    <InlineData(1, 1, 8, 3)>
-    <InlineData(2, 9, 18, 10)>
-    <InlineData(3, 19, 24, 3)>
-    Public Sub OgniProblemaSiRisolveDalTestoEStaSullaLinea(ByVal Tipo As Integer, ByVal Primo As Integer, ByVal Ultimo As Integer, ByVal Giri As Integer)
+    <InlineData(1, 1, 8, 300)>
+    <InlineData(2, 9, 18, 1000)>
+    <InlineData(3, 19, 24, 300)>
+    Public Sub OgniProblemaSiRisolveDalTestoEStaSullaLinea(ByVal Tipo As Integer, ByVal Primo As Integer, ByVal Ultimo As Integer, ByVal Quanti As Integer)
         Dim Visti As New HashSet(Of Integer)
         Apri(Tipo)
-        For Giro As Integer = 1 To Giri
-            If Giro > 1 Then
-                Es.mnuEsci.PerformClick()
-                Scegli(Tipo)
-            End If
-            For i As Integer = 1 To 100
-                Dim Testo As String = Es.LabelConsegna.Text
-                Dim Caso As Integer = CInt(Campo("CasoProblema"))
-                Dim Partenza As Integer = CInt(Campo("NumeroPartenza"))
-                Assert.InRange(Caso, Primo, Ultimo)
-                Visti.Add(Caso)
-                For Each Posizione As Integer In Posizioni(Testo)
-                    Assert.True(Posizione >= Partenza AndAlso Posizione <= Partenza + 20, $"Problema {Caso} fuori dalla linea ({Partenza}): {Testo}")
-                Next
-                Rispondi(RispostaDalTesto(Testo))
-                Assert.True(i = Es.CtrlEsattiErratiVerticale1.QuantiEsatti, $"Problema {Caso} non accetta la risposta: {Testo}")
-                Assert.Equal(0, Es.CtrlEsattiErratiVerticale1.QuantiErrati)
-                Es.PulsanteAvanti.PerformClick()
+        For i As Integer = 1 To Quanti
+            Dim Testo As String = Es.LabelConsegna.Text
+            Dim Caso As Integer = CInt(Campo("CasoProblema"))
+            Dim Partenza As Integer = CInt(Campo("NumeroPartenza"))
+            Assert.InRange(Caso, Primo, Ultimo)
+            Visti.Add(Caso)
+            For Each Posizione As Integer In Posizioni(Testo)
+                Assert.True(Posizione >= Partenza AndAlso Posizione <= Partenza + 20, $"Problema {Caso} fuori dalla linea ({Partenza}): {Testo}")
             Next
+            Rispondi(RispostaDalTesto(Testo))
+            Assert.True(i = Es.CtrlEsattiErratiVerticale1.QuantiEsatti, $"Problema {Caso} non accetta la risposta: {Testo}")
+            Assert.Equal(0, Es.CtrlEsattiErratiVerticale1.QuantiErrati)
+            Es.PulsanteAvanti.PerformClick()
         Next
         Assert.Equal(Ultimo - Primo + 1, Visti.Count)
     End Sub
