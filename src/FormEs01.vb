@@ -566,7 +566,7 @@ Public Class FormEs01
         ' The time must be written before the counter below is incremented, so that it lands in
         ' the same row as the problem text. The format is minutes, a double quote, seconds, then a
         ' single quote: Tempo 75 gives 1"15'.
-        ArchivioPerStampa(QuantiEserciziCompletati, 2) = [String].Concat((Tempo \ 60).ToString(), """", (Tempo Mod 60).ToString(), "'")
+        ArchivioPerStampa(QuantiEserciziCompletati, 2) = (Tempo \ 60).ToString & """" & (Tempo Mod 60).ToString & "'"
         ' Only a correct answer moves to the next row; wrong attempts keep piling up in column 1
         ' of the current row.
         QuantiEserciziCompletati += 1
@@ -798,8 +798,8 @@ Public Class FormEs01
     ''' Problem texts show numbers written in words, so the typed answer is compared with
     ''' NumeroEsatto rather than with the label text.
     ''' </summary>
-    Private Overloads Function NumLett(NumTmp As Integer) As String
-        Return NumeroInLettere(CDec(NumTmp), CType(1, EnumFormatoNumeroInLettere))
+    Private Function NumLett(NumTmp As Integer) As String
+        Return NumeroInLettere(NumTmp, EnumFormatoNumeroInLettere.FemminileSingolare)
     End Function
 
     Private Sub AxShockwaveFlash1_Enter(sender As System.Object, e As System.EventArgs) Handles AxShockwaveFlash1.Enter
