@@ -324,15 +324,13 @@ Public Class FormEs01
     Private Sub CreaProblema13()
         TextBoxNumero.Text = ""
         Dim Casuale1 As Integer = MioRandom.Next(NumeroMassimo)
-        Dim SaltiDaFAreMin1 As Integer = MioRandom.Next(1, 10)
+        NumeroEsatto = MioRandom.Next(1, 10)
 
         ' Here the answer is the number of steps (1 to 9), not a position. The loop redraws both
         ' values until the target stays within offset NumeroMassimo.
-        NumeroEsatto = SaltiDaFAreMin1
         While Casuale1 + NumeroEsatto > NumeroMassimo
             Casuale1 = MioRandom.Next(NumeroMassimo)
-            SaltiDaFAreMin1 = MioRandom.Next(1, 10)
-            NumeroEsatto = SaltiDaFAreMin1
+            NumeroEsatto = MioRandom.Next(1, 10)
         End While
 
         LabelConsegna.Text = "Jimmy è sul numero " & NumLett(Casuale1 + NumeroPartenza) & ". Quanti passi deve fare per raggiungere il numero " & NumLett(Casuale1 + NumeroEsatto + NumeroPartenza) & "?  "
@@ -347,15 +345,13 @@ Public Class FormEs01
     Private Sub CreaProblema14()
         TextBoxNumero.Text = ""
         Dim Casuale1 As Integer = MioRandom.Next(1, NumeroMassimo + 1)
-        Dim SaltiDaFAreMin1 As Integer = MioRandom.Next(1, 10)
+        NumeroEsatto = MioRandom.Next(1, 10)
 
-        NumeroEsatto = SaltiDaFAreMin1
         ' This runs only when the first draw would put the target below offset 0. Retries draw the
         ' start from the same range as above, and the steps from 1 to 2.
         While Casuale1 - NumeroEsatto < 0
             Casuale1 = MioRandom.Next(1, NumeroMassimo + 1)
-            SaltiDaFAreMin1 = MioRandom.Next(1, 3)
-            NumeroEsatto = SaltiDaFAreMin1
+            NumeroEsatto = MioRandom.Next(1, 3)
         End While
 
         LabelConsegna.Text = "Jimmy è sul numero " & NumLett(Casuale1 + NumeroPartenza) & ". Quanti passi deve fare per raggiungere il numero " & NumLett(NumeroPartenza + Casuale1 - NumeroEsatto) & "?  "
@@ -469,14 +465,12 @@ Public Class FormEs01
     Private Sub CreaProblema21()
         TextBoxNumero.Text = ""
         Dim Casuale1 As Integer = MioRandom.Next(NumeroMassimo)
-        Dim SaltiDaFAreMin1 As Integer = MioRandom.Next(2, NumeroMassimo)
+        NumeroEsatto = MioRandom.Next(2, NumeroMassimo)
 
         ' The answer is the jump count (2 to 19), not a position.
-        NumeroEsatto = SaltiDaFAreMin1
         While Casuale1 + NumeroEsatto > NumeroMassimo
             Casuale1 = MioRandom.Next(NumeroMassimo)
-            SaltiDaFAreMin1 = MioRandom.Next(2, NumeroMassimo)
-            NumeroEsatto = SaltiDaFAreMin1
+            NumeroEsatto = MioRandom.Next(2, NumeroMassimo)
         End While
         LabelConsegna.Text = "Jimmy è sul numero " & NumLett(NumeroPartenza + Casuale1) & ". Quanti salti deve fare per raggiungere il numero " & NumLett(NumeroPartenza + Casuale1 + NumeroEsatto) & "?  "
         ArchivioPerStampa(QuantiEserciziCompletati, 0) = LabelConsegna.Text & " "
@@ -490,14 +484,12 @@ Public Class FormEs01
     Private Sub CreaProblema22()
         TextBoxNumero.Text = ""
         Dim Casuale1 As Integer = MioRandom.Next(2, NumeroMassimo + 1)
-        Dim SaltiDaFAreMin1 As Integer = MioRandom.Next(2, NumeroMassimo)
+        NumeroEsatto = MioRandom.Next(2, NumeroMassimo)
 
         ' The answer is the jump count; the redraw keeps the target at or above the base.
-        NumeroEsatto = SaltiDaFAreMin1
         While Casuale1 - NumeroEsatto < 0
             Casuale1 = MioRandom.Next(2, NumeroMassimo + 1)
-            SaltiDaFAreMin1 = MioRandom.Next(2, NumeroMassimo)
-            NumeroEsatto = SaltiDaFAreMin1
+            NumeroEsatto = MioRandom.Next(2, NumeroMassimo)
         End While
 
         LabelConsegna.Text = "Jimmy è sul numero " & NumLett(NumeroPartenza + Casuale1) & ". Quanti salti deve fare per raggiungere il numero " & NumLett((NumeroPartenza + Casuale1) - NumeroEsatto) & "?  "
